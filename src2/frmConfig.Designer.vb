@@ -15,6 +15,7 @@ Partial Class frmConfig
     End Sub
 
     'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -370,5 +371,15 @@ Partial Class frmConfig
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents pnlConfig As System.Windows.Forms.Panel
+    Friend WithEvents lblFS As System.Windows.Forms.Label
+    Friend WithEvents lblInstallFor As System.Windows.Forms.Label
+    Friend WithEvents lblInstallFolders As System.Windows.Forms.Label
+    Friend WithEvents lblFS9Folder As System.Windows.Forms.Label
+    Friend WithEvents lblFSXFolder As System.Windows.Forms.Label
+    Friend WithEvents btnInstall As System.Windows.Forms.Button
+    Friend WithEvents btnFinish As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
 
 End Class
