@@ -581,7 +581,7 @@ Public Class frmConfig
                     My.Computer.FileSystem.CopyDirectory("FS9 Unique\Compatibility Files\compatibility files for EVI Shoreline", txtPath_CYYJ_FS9.Text & "\" & szMainFolder_FS9 & "\scenery", True)
                 End If
                 If chkUTCanAk.Checked And chkUTCanAk.Enabled Then
-                    My.Computer.FileSystem.CopyDirectory("FS9 Unique\Compatibility Files\compatibility files for UTCanAK", txtPath_CYYJ_FS9.Text & "\" & szMainFolder_FS9 & "\scenery", True)
+                    My.Computer.FileSystem.CopyDirectory("FS9 Unique\Compatibility Files\compatibility files for UTCanAk", txtPath_CYYJ_FS9.Text & "\" & szMainFolder_FS9 & "\scenery", True)
                 End If
                 If chkVicPlus.Checked And chkVicPlus.Enabled Then
                     My.Computer.FileSystem.CopyDirectory("FS9 Unique\Compatibility Files\compatibility files for VicPlus", txtPath_CYYJ_FS9.Text & "\" & szMainFolder_FS9 & "\scenery", True)
