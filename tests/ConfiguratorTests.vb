@@ -1,12 +1,6 @@
 Public Class ConfiguratorTests
     Inherits Fixture
 
-    Private Function Started() As frmConfig
-        Dim form As New frmConfig()
-        form.Show()
-        Return form
-    End Function
-
     Private Function InstallFolder(ByVal strFS As String) As String
         Return Root & "/" & strFS & "/Addon Scenery/CYYJ (2007)"
     End Function
@@ -121,8 +115,7 @@ Public Class ConfiguratorTests
 
     Public Shared Sub InstallScenario(ByVal args() As String)
         Register(FS9Key, "EXE Path", args(0))
-        Dim form As New frmConfig()
-        form.Show()
+        Dim form As frmConfig = Started()
         Raise(form.chkFS9Install, "OnClick")
         form.btnInstall.PerformClick()
     End Sub
@@ -217,12 +210,6 @@ Public Class ConfiguratorTests
             Assert.Equal("Common\texture", Read(strFolder & "\CYYJ\texture\shared.bgl"))
             Assert.Equal("Effects", Read(FSX & "\Effects\shared.bgl"))
         End Using
-    End Sub
-
-    Public Shared Sub CancelScenario(ByVal args() As String)
-        Dim form As New frmConfig()
-        form.Show()
-        form.btnCancel.PerformClick()
     End Sub
 
     <Fact>

@@ -32,7 +32,7 @@ Public Module Support
     ''' <summary>Writes a file, creating its folder; the text defaults to the file's name.</summary>
     Public Sub Put(ByVal strFile As String, Optional ByVal strText As String = Nothing)
         Directory.CreateDirectory(Path.GetDirectoryName(Local(strFile)))
-        File.WriteAllText(Local(strFile), If(strText, Path.GetFileName(strFile)))
+        File.WriteAllText(Local(strFile), If(strText, Path.GetFileName(Local(strFile))))
     End Sub
 
     Public Function Read(ByVal strFile As String) As String
@@ -124,6 +124,17 @@ Public Module Support
             Return child.ExitCode
         End Using
     End Function
+
+    ''' <summary>The program's form, shown: its Load has run.</summary>
+    Public Function Started() As frmConfig
+        Dim form As New frmConfig()
+        form.Show()
+        Return form
+    End Function
+
+    Public Sub CancelScenario(ByVal args() As String)
+        Started().btnCancel.PerformClick()
+    End Sub
 
     Public Function Main(ByVal args() As String) As Integer
         LogFile = args(0)

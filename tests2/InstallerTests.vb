@@ -1,15 +1,8 @@
 Public Class InstallerTests
     Inherits Fixture
 
-    Private Function Started() As frmConfig
-        Dim form As New frmConfig()
-        form.Show()
-        Return form
-    End Function
-
     Public Shared Sub StartScenario(ByVal args() As String)
-        Dim form As New frmConfig()
-        form.Show()
+        Started()
     End Sub
 
     <Fact>
@@ -214,12 +207,6 @@ Public Class InstallerTests
             Assert.False(form.chkUTXCanada.Checked)
             Assert.Equal(3, Said().Split(CChar(vbLf)).Count(Function(strLine) strLine.EndsWith("Please confirm that you wish these files to be installed.")))
         End Using
-    End Sub
-
-    Public Shared Sub CancelScenario(ByVal args() As String)
-        Dim form As New frmConfig()
-        form.Show()
-        form.btnCancel.PerformClick()
     End Sub
 
     <Fact>
