@@ -174,6 +174,7 @@ Public Class frmConfig
                 If strPath_CYYJ = "" Then
                     strChk = ""
                     For Each strActual As String In My.Computer.FileSystem.GetFiles(strPath_FS & "\Addon Scenery", FileIO.SearchOption.SearchAllSubDirectories, strKeyFile)
+                        If InStrRev(LCase(strActual), "\scenery\" & LCase(strKeyFile)) = 0 Then Continue For
                         If strChk = "" Then
                             strChk = strActual
                         Else
@@ -257,16 +258,18 @@ Public Class frmConfig
         If strPath_CYYJ <> "" Then
             If My.Computer.FileSystem.DirectoryExists(strPath_CYYJ) Then
                 For Each strActual As String In My.Computer.FileSystem.GetFiles(strPath_CYYJ, FileIO.SearchOption.SearchAllSubDirectories, strKeyFile)
-                    intCount = intCount + 1
+                    ' A hit outside a folder named scenery is no copy.
+                    If InStrRev(LCase(strActual), "\scenery\" & LCase(strKeyFile)) = 0 Then Continue For
                     ' Example: with path "D:\Scen\X", the hit "D:\Scen\X\CYYJ\scenery\key.bgl" is
                     ' cut to "D:\Scen\X\CYYJ", and the +2 skips the path and its separator,
                     ' leaving "CYYJ".
                     strActual = Mid$(strActual, 1, InStrRev(LCase(strActual), "\scenery\" & LCase(strKeyFile)) - 1)
                     strActual = Mid$(strActual, Len(strPath_CYYJ) + 2)
                     ' Only copies whose main folder is a direct child of the chosen folder become
-                    ' candidates, but every hit raises intCount.
+                    ' candidates and raise intCount.
                     If InStr(strActual, "\") <= 0 Then
-                        ' From the second hit on, the user is offered the previous candidate; Yes
+                        intCount = intCount + 1
+                        ' From the second candidate on, the user is offered the previous one; Yes
                         ' forces a count of 1 and keeps that candidate.
                         If intCount > 1 Then
                             If intCount = 2 Then
@@ -307,9 +310,9 @@ Public Class frmConfig
     End Sub
 
     ''' <summary>
-    ''' A simulator path gates its install controls. An empty install path forces its checkbox off.
-    ''' The FS9 add-on boxes follow the FS9 checkbox, and Install needs at least one simulator
-    ''' checked.
+    ''' A simulator path gates its install controls. An empty install or simulator path forces its
+    ''' checkbox off. The FS9 add-on boxes follow the FS9 checkbox, keeping the locks that
+    ''' CompatibilityDependencies_FS9 set, and Install needs at least one simulator checked.
     ''' </summary>
     Private Sub HandleEnables()
         Dim fEnable As Boolean
@@ -324,11 +327,11 @@ Public Class frmConfig
         txtPath_CYYJ_FSX.Enabled = fEnable
         btnChange_CYYJ_FSX.Enabled = fEnable
 
-        If txtPath_CYYJ_FS9.Text = "" Then chkPath_CYYJ_FS9.Checked = False
-        If txtPath_CYYJ_FSX.Text = "" Then chkPath_CYYJ_FSX.Checked = False
+        If txtPath_CYYJ_FS9.Text = "" Or Not chkPath_CYYJ_FS9.Enabled Then chkPath_CYYJ_FS9.Checked = False
+        If txtPath_CYYJ_FSX.Text = "" Or Not chkPath_CYYJ_FSX.Enabled Then chkPath_CYYJ_FSX.Checked = False
 
-        chkBCRoads.Enabled = chkPath_CYYJ_FS9.Checked
-        chkEVIShoreline.Enabled = chkPath_CYYJ_FS9.Checked
+        chkBCRoads.Enabled = chkPath_CYYJ_FS9.Checked And Not chkUTCanAk.Checked
+        chkEVIShoreline.Enabled = chkPath_CYYJ_FS9.Checked And Not (chkUTCanAk.Checked Or chkVicPlus.Checked)
         chkUTCanAk.Enabled = chkPath_CYYJ_FS9.Checked
         chkVicPlus.Enabled = chkPath_CYYJ_FS9.Checked
         chkUTXCanada.Enabled = chkPath_CYYJ_FSX.Checked

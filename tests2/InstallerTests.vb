@@ -47,6 +47,11 @@ Public Class InstallerTests
             form.btnFind_FS9.PerformClick()
             Assert.Equal(FS9, form.txtPath_FS9.Text)
             Assert.True(form.chkPath_CYYJ_FS9.Enabled)
+            Raise(form.chkPath_CYYJ_FS9, "OnClick")
+            Assert.True(form.btnInstall.Enabled)
+            form.txtPath_FS9.Text = Root
+            Raise(form.txtPath_FS9, "OnLostFocus")
+            Assert.False(form.chkPath_CYYJ_FS9.Checked Or form.btnInstall.Enabled)
 
             form.txtPath_FSX.Text = Root
             Answer(DialogResult.OK)
@@ -158,6 +163,23 @@ Public Class InstallerTests
     End Sub
 
     <Fact>
+    Public Sub ChangeToAFolderAboveTheOnlyCopyKeepsWhatElseItHolds()
+        Register(FS9Key, "EXE Path", FS9)
+        Dim strAddons As String = FS9 & "/Addon Scenery"
+        Put(strAddons & "\CYYJ (2007)\CYYJ\scenery\CYYJ_Flatten_LWM3.bgl")
+        Put(strAddons & "\scenery\other.bgl")
+        Using form As frmConfig = Started()
+            Answer(strAddons, DialogResult.OK)
+            form.btnChange_CYYJ_FS9.PerformClick()
+            Assert.Contains("the selected folder does not contain CYYJ", Said())
+            Raise(form.chkPath_CYYJ_FS9, "OnClick")
+            Answer(DialogResult.Yes, DialogResult.OK)
+            form.btnInstall.PerformClick()
+            Assert.True(File.Exists(strAddons & "/scenery/other.bgl") And File.Exists(strAddons & "/CYYJ/scenery/scenery.bgl"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TickingFS9FindsTheAddOnsAndInstallsTheUnlockedOnes()
         Register(FS9Key, "EXE Path", FS9)
         Register(Uninstall & "Ultimate Terrain - Canada & Alaska")
@@ -167,6 +189,8 @@ Public Class InstallerTests
             Raise(form.chkPath_CYYJ_FS9, "OnClick")
             Assert.True(form.chkUTCanAk.Checked And form.chkBCRoads.Checked And form.chkVicPlus.Checked)
             Assert.False(form.chkEVIShoreline.Checked Or form.chkBCRoads.Enabled Or form.chkEVIShoreline.Enabled)
+            Raise(form.txtPath_FS9, "OnLostFocus")
+            Assert.False(form.chkBCRoads.Enabled Or form.chkEVIShoreline.Enabled)
 
             Answer(DialogResult.Yes, DialogResult.OK)
             form.btnInstall.PerformClick()
