@@ -232,7 +232,7 @@ Public Class frmConfig
     ''' <summary>
     ''' All source paths here are relative, so they resolve against the current directory, which
     ''' must be the unpacked setup folder. The checks run in order and the first missing item sets a
-    ''' code from 1 to 9. Any missing item skips both installs and ends the program after the
+    ''' code from 1 to 12. Any missing item skips both installs and ends the program after the
     ''' message.
     ''' </summary>
     Private Sub btnInstall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInstall.Click
@@ -256,6 +256,12 @@ Public Class frmConfig
             sError = "8"
         ElseIf Not My.Computer.FileSystem.FileExists("Common\Traffic_CYYJ.bgl") Then
             sError = "9"
+        ElseIf Not My.Computer.FileSystem.DirectoryExists("FSX Unique\scenery") Then
+            sError = "10"
+        ElseIf Not My.Computer.FileSystem.DirectoryExists("FSX Unique\texture") Then
+            sError = "11"
+        ElseIf Not My.Computer.FileSystem.DirectoryExists("FSX Unique\FS9UTinFSX") Then
+            sError = "12"
         Else
             ' FS9 and FSX run independently. One click can install both, and declining one
             ' confirmation does not skip the other.
