@@ -4,8 +4,8 @@
 set -e
 cd "$(dirname "$0")"
 dotnet build tests
-dotnet build tests2
+dotnet build installer-tests
 runner=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 export MONO_REGISTRY_PATH=$(mktemp -d)
 xvfb-run -a mono "$runner" tests/bin/Debug/net48/ConfiguratorTests.exe -parallel none
-xvfb-run -a mono "$runner" tests2/bin/Debug/net48/InstallerTests.exe -parallel none
+xvfb-run -a mono "$runner" installer-tests/bin/Debug/net48/InstallerTests.exe -parallel none
