@@ -347,7 +347,7 @@ Public Class frmConfig
     ''' <summary>
     ''' Validation runs on LostFocus, not on every keystroke.
     ''' </summary>
-    Private Sub txtPath_FS9_Changed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPath_FS9.LostFocus
+    Private Sub txtPath_FS9_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPath_FS9.LostFocus
         CheckFSFolder(txtPath_FS9.Text, szPath_FS9, "FS9")
         HandleEnables()
     End Sub
@@ -358,7 +358,7 @@ Public Class frmConfig
         HandleEnables()
     End Sub
 
-    Private Sub txtPath_FSX_Changed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPath_FSX.LostFocus
+    Private Sub txtPath_FSX_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPath_FSX.LostFocus
         CheckFSFolder(txtPath_FSX.Text, szPath_FSX, "FSX")
         HandleEnables()
     End Sub
@@ -373,13 +373,13 @@ Public Class frmConfig
         If chkPath_CYYJ_FS9.Checked Then FindCompatibleAddons("FS9")
     End Sub
 
-    Private Sub btnFind_CYYJ_FS9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChange_CYYJ_FS9.Click
+    Private Sub btnChange_CYYJ_FS9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChange_CYYJ_FS9.Click
         FindFolder(txtPath_CYYJ_FS9.Text)
         CheckCYYJFolder(txtPath_CYYJ_FS9.Text, szPath_CYYJ_FS9, szMainFolder_FS9, fInstalled_CYYJ_FS9, "CYYJ_Flatten_LWM3.bgl", "FS9")
         HandleEnables()
     End Sub
 
-    Private Sub txtPath_CYYJ_FS9_Changed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPath_CYYJ_FS9.LostFocus
+    Private Sub txtPath_CYYJ_FS9_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPath_CYYJ_FS9.LostFocus
         CheckCYYJFolder(txtPath_CYYJ_FS9.Text, szPath_CYYJ_FS9, szMainFolder_FS9, fInstalled_CYYJ_FS9, "CYYJ_Flatten_LWM3.bgl", "FS9")
         HandleEnables()
     End Sub
@@ -391,13 +391,13 @@ Public Class frmConfig
         If chkPath_CYYJ_FSX.Checked Then FindCompatibleAddons("FSX")
     End Sub
 
-    Private Sub btnFind_CYYJ_FSX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChange_CYYJ_FSX.Click
+    Private Sub btnChange_CYYJ_FSX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChange_CYYJ_FSX.Click
         FindFolder(txtPath_CYYJ_FSX.Text)
         CheckCYYJFolder(txtPath_CYYJ_FSX.Text, szPath_CYYJ_FSX, szMainFolder_FSX, fInstalled_CYYJ_FSX, "CVX_CYYJ_Flatten_x.bgl", "FSX")
         HandleEnables()
     End Sub
 
-    Private Sub txtPath_CYYJ_FSX_Changed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPath_CYYJ_FSX.LostFocus
+    Private Sub txtPath_CYYJ_FSX_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPath_CYYJ_FSX.LostFocus
         CheckCYYJFolder(txtPath_CYYJ_FSX.Text, szPath_CYYJ_FSX, szMainFolder_FSX, fInstalled_CYYJ_FSX, "CVX_CYYJ_Flatten_x.bgl", "FSX")
         HandleEnables()
     End Sub
