@@ -57,43 +57,43 @@ Public Class frmConfig
     ''' missing item is reported, and its code must match its line in the message.
     ''' </summary>
     Private Function CheckFiles() As Boolean
-        Dim szFile As String = ""
+        Dim szError As String = ""
 
         If Not My.Computer.FileSystem.DirectoryExists("FS9 Unique\scenery") Then
-            szFile = "1"
+            szError = "1"
         ElseIf Not My.Computer.FileSystem.DirectoryExists("FS9 Unique\texture") Then
-            szFile = "2"
+            szError = "2"
         ElseIf Not My.Computer.FileSystem.DirectoryExists("FS9 Unique\CYYJ Landclass") Then
-            szFile = "3"
+            szError = "3"
         ElseIf Not My.Computer.FileSystem.DirectoryExists("FS9 Unique\Compatibility Files\compatibility files for Default") Then
-            szFile = "4"
+            szError = "4"
         ElseIf Not My.Computer.FileSystem.DirectoryExists("FS9 Unique\Compatibility Files\compatibility files for BCRoads") Then
-            szFile = "5"
+            szError = "5"
         ElseIf Not My.Computer.FileSystem.DirectoryExists("FS9 Unique\Compatibility Files\compatibility files for EVI Shoreline") Then
-            szFile = "6"
+            szError = "6"
         ElseIf Not My.Computer.FileSystem.DirectoryExists("FS9 Unique\Compatibility Files\compatibility files for UTCanAk") Then
-            szFile = "7"
+            szError = "7"
         ElseIf Not My.Computer.FileSystem.DirectoryExists("FS9 Unique\Compatibility Files\compatibility files for VicPlus") Then
-            szFile = "8"
+            szError = "8"
         ElseIf Not My.Computer.FileSystem.DirectoryExists("FSX Unique\scenery") Then
-            szFile = "9"
+            szError = "9"
         ElseIf Not My.Computer.FileSystem.DirectoryExists("FSX Unique\texture") Then
-            szFile = "10"
+            szError = "10"
         ElseIf Not My.Computer.FileSystem.DirectoryExists("FSX Unique\Compatibility Files\compatibility files for DefaultX") Then
-            szFile = "11"
+            szError = "11"
         ElseIf Not My.Computer.FileSystem.DirectoryExists("FSX Unique\Compatibility Files\compatibility files for UTXCanada") Then
-            szFile = "12"
+            szError = "12"
         ElseIf Not My.Computer.FileSystem.DirectoryExists("Common\scenery") Then
-            szFile = "13"
+            szError = "13"
         ElseIf Not My.Computer.FileSystem.DirectoryExists("Common\texture") Then
-            szFile = "14"
+            szError = "14"
         ElseIf Not My.Computer.FileSystem.DirectoryExists("Effects") Then
-            szFile = "15"
+            szError = "15"
         ElseIf Not My.Computer.FileSystem.FileExists("CYYJ (2007) User Manual.pdf") Then
-            szFile = "16"
+            szError = "16"
         End If
-        If szFile <> "" Then
-            MsgBox("Some of the files required for the installation of CYYJ (2007) are missing. Either the downloaded installation file is corrupted or files have been removed from it or from the installation folder. (Error code: " & szFile & ")" & vbCr & vbCr & _
+        If szError <> "" Then
+            MsgBox("Some of the files required for the installation of CYYJ (2007) are missing. Either the downloaded installation file is corrupted or files have been removed from it or from the installation folder. (Error code: " & szError & ")" & vbCr & vbCr & _
              "Error   Missing File/Folder" & vbCr & _
              "  1   FS9 Unique\scenery" & vbCr & _
              "  2   FS9 Unique\texture" & vbCr & _
@@ -112,7 +112,7 @@ Public Class frmConfig
              " 15   Effects" & vbCr & _
              " 16   CYYJ (2007) User Manual.pdf")
         End If
-        Return szFile = ""
+        Return szError = ""
     End Function
 
     ''' <summary>
@@ -121,20 +121,20 @@ Public Class frmConfig
     ''' </summary>
     Private Function GetRegItem(ByVal strKey As String, ByVal strItem As String, ByVal fStrip As Boolean) As String
         Dim strRetVal As String = ""
-        Dim strRegTest1 As String = ""
+        Dim strWow6432Node As String = ""
         Dim strFullKey As String
         Dim regKey As Microsoft.Win32.RegistryKey
 
         Do
-            strFullKey = "Software" & strRegTest1 & "\\" & strKey
+            strFullKey = "Software" & strWow6432Node & "\\" & strKey
             regKey = My.Computer.Registry.LocalMachine.OpenSubKey(strFullKey)
             If regKey Is Nothing Then
                 regKey = My.Computer.Registry.CurrentUser.OpenSubKey(strFullKey)
             End If
             ' The loop runs at most twice: it stops once a key is open or after the Wow6432Node
             ' pass.
-            If regKey Is Nothing = False Or strRegTest1 <> "" Then Exit Do
-            strRegTest1 = "\\Wow6432Node"
+            If regKey Is Nothing = False Or strWow6432Node <> "" Then Exit Do
+            strWow6432Node = "\\Wow6432Node"
         Loop
 
         If regKey Is Nothing = False Then
@@ -408,21 +408,21 @@ Public Class frmConfig
     ''' in the fInstalled flags so later ticks warn only for undetected add-ons.
     ''' </summary>
     Private Sub FindCompatibleAddons(ByVal strFS As String)
-        Dim strCount As String
+        Dim strFound As String
 
         If strFS = "FS9" Then
-            strCount = ""
+            strFound = ""
             For Each strActual As String In My.Computer.FileSystem.GetFiles(txtPath_FS9.Text & "\Addon Scenery", FileIO.SearchOption.SearchAllSubDirectories, "BCARTERIAL1.BGL")
-                strCount = strCount & strActual
+                strFound = strFound & strActual
             Next
-            chkBCRoads.Checked = strCount <> ""
+            chkBCRoads.Checked = strFound <> ""
             fInstalled_BCRoads = chkBCRoads.Checked
 
-            strCount = ""
+            strFound = ""
             For Each strActual As String In My.Computer.FileSystem.GetFiles(txtPath_FS9.Text & "\Addon Scenery", FileIO.SearchOption.SearchAllSubDirectories, "EVI04_VTP.bgl")
-                strCount = strCount & strActual
+                strFound = strFound & strActual
             Next
-            chkEVIShoreline.Checked = strCount <> ""
+            chkEVIShoreline.Checked = strFound <> ""
             fInstalled_EVI = chkEVIShoreline.Checked
 
             chkVicPlus.Checked = My.Computer.FileSystem.DirectoryExists(txtPath_FS9.Text & "\Addon Scenery\VicPlus")
