@@ -180,6 +180,23 @@ Public Class InstallerTests
     End Sub
 
     <Fact>
+    Public Sub ATypedInstallFolderLeftWithTabKeepsTheTick()
+        Register(FS9Key, "EXE Path", FS9)
+        Register(FSXKey, "SetupPath", FSX)
+        Directory.CreateDirectory(Root & "/Fresh")
+        Using form As frmConfig = Started()
+            Raise(form.chkPath_CYYJ_FS9, "OnClick")
+            form.txtPath_CYYJ_FS9.Focus()
+            form.txtPath_CYYJ_FS9.Text = Root & "/Fresh"
+            ' Tab: FSX's install box takes the focus, then FS9's box checks its folder.
+            Answer(DialogResult.OK)
+            form.txtPath_CYYJ_FSX.Focus()
+            Assert.Contains("the selected folder does not contain CYYJ", Said())
+            Assert.True(form.chkPath_CYYJ_FS9.Checked And form.btnInstall.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TickingFS9FindsTheAddOnsAndInstallsTheUnlockedOnes()
         Register(FS9Key, "EXE Path", FS9)
         Register(Uninstall & "Ultimate Terrain - Canada & Alaska")

@@ -327,8 +327,8 @@ Public Class frmConfig
         txtPath_CYYJ_FSX.Enabled = fEnable
         btnChange_CYYJ_FSX.Enabled = fEnable
 
-        If txtPath_CYYJ_FS9.Text = "" Or Not chkPath_CYYJ_FS9.Enabled Then chkPath_CYYJ_FS9.Checked = False
-        If txtPath_CYYJ_FSX.Text = "" Or Not chkPath_CYYJ_FSX.Enabled Then chkPath_CYYJ_FSX.Checked = False
+        If txtPath_CYYJ_FS9.Text = "" Or txtPath_FS9.Text = "" Then chkPath_CYYJ_FS9.Checked = False
+        If txtPath_CYYJ_FSX.Text = "" Or txtPath_FSX.Text = "" Then chkPath_CYYJ_FSX.Checked = False
 
         chkBCRoads.Enabled = chkPath_CYYJ_FS9.Checked And Not chkUTCanAk.Checked
         chkEVIShoreline.Enabled = chkPath_CYYJ_FS9.Checked And Not (chkUTCanAk.Checked Or chkVicPlus.Checked)
